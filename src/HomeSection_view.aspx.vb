@@ -520,7 +520,7 @@ Public Class HomeSectionview
 
         ' Load row based on key values
         Public Function LoadRow() As Boolean
-            Dim rs As System.Data.SqlClient.SqlDataReader = Nothing
+            Dim rs As System.Data.Common.DbDataReader = Nothing
             ' Row_Selecting receives the key filter before it becomes CurrentFilter, so the event
             ' can change which row is loaded.
             Dim sFilter As String = HomeSection.KeyFilter
@@ -545,7 +545,7 @@ Public Class HomeSectionview
         End Function
 
         ' Load row values from recordset
-        Public Sub LoadRowValues(ByRef dr As System.Data.SqlClient.SqlDataReader)
+        Public Sub LoadRowValues(ByRef dr As System.Data.Common.DbDataReader)
             ' With no reader, the field values from any earlier load stay as they were.
             If dr Is Nothing Then Exit Sub
             Dim row As System.Collections.Specialized.OrderedDictionary = Conn.GetRow(dr)

@@ -1,4 +1,4 @@
-<%@ page language="vb" masterpagefile="masterpage.master" autoeventwireup="false" inherits="HomeSectionview, App_Web_0hby211r" codepage="65001" %>
+<%@ page language="vb" masterpagefile="masterpage.master" autoeventwireup="true" inherits="HomeSectionview, App" codepage="65001" %>
 
 <asp:content id="Content" contentplaceholderid="Content" runat="Server">
 <% If ew_Empty(HomeSection.Export) Then %>

@@ -46,7 +46,8 @@ nohup fastcgi-mono-server4 /applications=/:"$root/src" /socket=tcp:127.0.0.1:$fc
 echo $! > "$run/fastcgi.pid"
 nginx -c "$run/nginx.conf"
 for _ in $(seq 1 120); do
-  curl -s -o /dev/null "http://127.0.0.1:$port/Admin/login.aspx" && break
+  code=$(curl -s -o /dev/null -w '%{http_code}' "http://127.0.0.1:$port/Admin/login.aspx" || true)
+  [ "$code" = 200 ] && break
   sleep 1
 done
 echo "http://127.0.0.1:$port/Admin/login.aspx"

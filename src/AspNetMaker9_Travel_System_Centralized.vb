@@ -4,6 +4,8 @@
 ''' </summary>
 Partial Public Class AspNetMaker9_Travel_System_Centralized
     Inherits System.Web.UI.Page
+    ' The compiled pages are served as handlers, which get the session only through this
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Public Const EW_CLIENT_VALIDATE As Boolean = True
     Public Const EW_PROJECT_NAME As String = "Travel_System_Centralized"

@@ -136,7 +136,7 @@ Public Class Company_AboutDictionarylist
         ' The master record from showmaster, kept in the session until another master or a plain
         ' request to the page
         Public Sub SetUpMasterParms()
-            If ew_Get("showmaster") <> "" OrElse HttpContext.Current.Request.QueryString.Count = 0 Then
+            If HttpContext.Current.Request.QueryString("showmaster") IsNot Nothing OrElse HttpContext.Current.Request.QueryString.Count = 0 Then
                 Company_AboutDictionary.CurrentMasterTable = ""
                 Company_AboutDictionary.AboutID.SessionValue = ""
                 If ew_Get("showmaster") = "Company_About" AndAlso ew_Get("AboutID") <> "" Then

@@ -32,6 +32,7 @@ http {
   server {
     listen 127.0.0.1:$port;
     root $root/src;
+    location = /Admin/calendar/calendar.js { alias $root/stubs/calendar.js; }
     location / {
       include /etc/nginx/fastcgi_params;
       fastcgi_param PATH_INFO "";

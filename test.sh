@@ -1,7 +1,6 @@
 #!/usr/bin/env bash
 # Installs what a fresh machine lacks (Debian's Mono, its FastCGI server, nginx, SQLite, Chromium),
-# builds
-# the site (with CKEditor from npm) and runs the tests against it, some in headless Chromium.
+# builds the site (with CKEditor from npm) and runs the tests against it, some in headless Chromium.
 set -eu
 cd "$(dirname "$0")"
 if ! command -v fastcgi-mono-server4 >/dev/null || ! command -v nginx >/dev/null || ! command -v sqlite3 >/dev/null \

@@ -18,12 +18,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
         End Property
 
-        Public ReadOnly Property PageID() As String
-            Get
-                Return m_PageID
-            End Get
-        End Property
-
         Public ReadOnly Property PageObjName() As String
             Get
                 Return m_PageObjName
@@ -69,15 +63,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
             Set(ByVal v As cFormObj)
                 m_ParentPage.ObjForm = v
-            End Set
-        End Property
-
-        Public Property CurrentPage() As AspNetMakerPage
-            Get
-                Return m_ParentPage.CurrentPage
-            End Get
-            Set(ByVal v As AspNetMakerPage)
-                m_ParentPage.CurrentPage = v
             End Set
         End Property
 
@@ -619,15 +604,11 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Set
         End Property
 
-        ' Where an add page returns: the list page unless another URL was kept
-        Public Property ReturnUrl() As String
+        ' Where an add page returns: the list page
+        Public ReadOnly Property ReturnUrl() As String
             Get
-                Dim s As String = Convert.ToString(ew_Session(SessionKey("ReturnUrl")))
-                Return IIf(s = "", ListUrl, s)
+                Return ListUrl
             End Get
-            Set(ByVal v As String)
-                ew_Session(SessionKey("ReturnUrl")) = v
-            End Set
         End Property
 
         Public ReadOnly Property RowAttributes() As String
@@ -762,12 +743,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public ReadOnly Property AddUrl() As String
             Get
                 Return UrlPrefix & "add.aspx"
-            End Get
-        End Property
-
-        Public ReadOnly Property ViewUrl() As String
-            Get
-                Return UrlPrefix & "view.aspx?" & KeyUrl
             End Get
         End Property
 

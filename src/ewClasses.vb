@@ -184,12 +184,6 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Get
         End Property
 
-        Public ReadOnly Property IsAdmin() As Boolean
-            Get
-                Return IsLoggedIn() AndAlso CurrentUserLevelID = -1
-            End Get
-        End Property
-
         ' The token that the remember-me cookie holds for a user
         Public Shared Function LoginToken(ByVal userName As String, ByVal password As String) As String
             Using sha As System.Security.Cryptography.SHA256 = System.Security.Cryptography.SHA256.Create()

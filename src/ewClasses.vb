@@ -124,7 +124,10 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         End Sub
 
         Private Function Find(ByVal xpath As String) As String
-            Dim node As System.Xml.XmlNode = Doc.SelectSingleNode(xpath)
+            Dim node As System.Xml.XmlNode
+            SyncLock Doc
+                node = Doc.SelectSingleNode(xpath)
+            End SyncLock
             If node Is Nothing Then Return ""
             Return node.Attributes("value").Value
         End Function

@@ -119,12 +119,7 @@ Public Class ApplicationServicesadd
         '
         Public Sub RenderRow()
             ApplicationServices.Row_Rendering()
-            Dim list As ArrayList = Conn.GetRows("SELECT [ApplicationID], [ApplicationName] FROM [dbo].[Applications] ORDER BY [ApplicationName]")
-            Dim first As New System.Collections.Specialized.OrderedDictionary
-            first("ApplicationID") = ""
-            first("ApplicationName") = Language.Phrase("PleaseSelect")
-            list.Insert(0, first)
-            ApplicationServices.ApplicationID.EditValue = list
+            ApplicationServices.ApplicationID.EditValue = SelectList("SELECT [ApplicationID], [ApplicationName] FROM [dbo].[Applications] ORDER BY [ApplicationName]")
             ApplicationServices.ServiceName.EditValue = ew_HtmlEncode(ApplicationServices.ServiceName.CurrentValue)
             ApplicationServices.ServiceDescription.EditValue = ew_HtmlEncode(ApplicationServices.ServiceDescription.CurrentValue)
             ApplicationServices.Row_Rendered()

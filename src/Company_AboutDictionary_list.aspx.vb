@@ -262,15 +262,8 @@ Public Class Company_AboutDictionarylist
             Return True
         End Function
 
-        ' The (value, text) pairs of a lookup, after a blank choice
-        Private Function SelectList(ByVal sql As String) As ArrayList
-            Dim list As ArrayList = Conn.GetRows(sql)
-            Dim first As New System.Collections.Specialized.OrderedDictionary
-            first("value") = ""
-            first("text") = Language.Phrase("PleaseSelect")
-            list.Insert(0, first)
-            Return list
-        End Function
+        ' The choices of the AboutID and LanguageID select boxes, read once for all rows
+        Private AboutList, LanguageList As ArrayList
 
         '
         ' Render row values based on field settings
@@ -286,8 +279,12 @@ Public Class Company_AboutDictionarylist
                     .Title.ViewValue = .Title.CurrentValue
                     .Description.ViewValue = .Description.CurrentValue
                 ElseIf .RowType = 2 OrElse .RowType = 3 Then ' Add or edit row
-                    .AboutID.EditValue = SelectList("SELECT [AboutID], [Title] FROM [dbo].[Company_About] ORDER BY [AboutID]")
-                    .LanguageID.EditValue = SelectList("SELECT [LanguageID], [LanguageName] FROM [dbo].[Languages] ORDER BY [LanguageID]")
+                    If AboutList Is Nothing Then
+                        AboutList = SelectList("SELECT [AboutID], [Title] FROM [dbo].[Company_About] ORDER BY [AboutID]")
+                        LanguageList = SelectList("SELECT [LanguageID], [LanguageName] FROM [dbo].[Languages] ORDER BY [LanguageID]")
+                    End If
+                    .AboutID.EditValue = AboutList
+                    .LanguageID.EditValue = LanguageList
                     .Title.EditValue = ew_HtmlEncode(.Title.CurrentValue)
                     .Description.EditValue = ew_HtmlEncode(.Description.CurrentValue)
                 End If

@@ -205,6 +205,16 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Return IIf(name Is Nothing OrElse IsDBNull(name), value, name)
         End Function
 
+        ' The (value, text) pairs of a lookup, after a blank choice
+        Public Function SelectList(ByVal sql As String) As ArrayList
+            Dim list As ArrayList = Conn.GetRows(sql)
+            Dim first As New System.Collections.Specialized.OrderedDictionary
+            first("value") = ""
+            first("text") = Language.Phrase("PleaseSelect")
+            list.Insert(0, first)
+            Return list
+        End Function
+
         ' Read a posted field into the field's current value
         Public Sub LoadFormValue(ByVal fld As cField)
             fld.FormValue = ObjForm.GetValue("x_" & fld.FldVar)

@@ -153,10 +153,7 @@ Public Class Company_AboutDictionarylist
             Using dr As DbDataReader = Conn.GetDataReader(Company_About.SQL)
                 MasterRecordExists = dr.Read()
                 If MasterRecordExists Then
-                    Dim row As System.Collections.Specialized.OrderedDictionary = Conn.GetRow(dr)
-                    For Each fld As cField In Company_About.Fields
-                        fld.DbValue = row(fld.FldName)
-                    Next
+                    Company_About.LoadDbValues(Conn.GetRow(dr))
                 End If
             End Using
         End Sub

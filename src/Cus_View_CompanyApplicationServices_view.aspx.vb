@@ -108,9 +108,7 @@ Public Class Cus_View_CompanyApplicationServicesview
                 If Not rs.Read Then Return False
                 Dim row As System.Collections.Specialized.OrderedDictionary = Conn.GetRow(rs)
                 Cus_View_CompanyApplicationServices.Row_Selected(row)
-                For Each fld As cField In Cus_View_CompanyApplicationServices.Fields
-                    fld.DbValue = row(fld.FldName)
-                Next
+                Cus_View_CompanyApplicationServices.LoadDbValues(row)
                 Cus_View_CompanyApplicationServices.IsActive.DbValue = IIf(ew_ConvertToBool(row("IsActive")), "1", "0")
                 Cus_View_CompanyApplicationServices.IsPaid.DbValue = IIf(ew_ConvertToBool(row("IsPaid")), "1", "0")
             Catch

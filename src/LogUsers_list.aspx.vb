@@ -108,9 +108,7 @@ Public Class LogUserslist
             If dr Is Nothing Then Exit Sub
             Dim row As System.Collections.Specialized.OrderedDictionary = Conn.GetRow(dr)
             LogUsers.Row_Selected(row)
-            For Each fld As cField In LogUsers.Fields
-                fld.DbValue = row(fld.FldName)
-            Next
+            LogUsers.LoadDbValues(row)
         End Sub
 
         '

@@ -93,14 +93,19 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             End Set
         End Property
 
+        ' Add a message to the one of its kind that waits in the session, to be shown after a redirect
+        Private Sub AddSessionMessage(ByVal key As String, ByVal v As String)
+            Dim sMessage As String = Convert.ToString(ew_Session(EW_PROJECT_NAME & key))
+            ew_AddMessage(sMessage, v)
+            ew_Session(EW_PROJECT_NAME & key) = sMessage
+        End Sub
+
         Public Property Message() As String
             Get
                 Return CStr(ew_Session(EW_PROJECT_NAME & "_Message"))
             End Get
             Set(ByVal v As String)
-                Dim sMessage As String = Convert.ToString(ew_Session(EW_PROJECT_NAME & "_Message"))
-                ew_AddMessage(sMessage, v)
-                ew_Session(EW_PROJECT_NAME & "_Message") = sMessage
+                AddSessionMessage("_Message", v)
             End Set
         End Property
 
@@ -109,9 +114,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return CStr(ew_Session(EW_PROJECT_NAME & "_Failure_Message"))
             End Get
             Set(ByVal v As String)
-                Dim sMessage As String = Convert.ToString(ew_Session(EW_PROJECT_NAME & "_Failure_Message"))
-                ew_AddMessage(sMessage, v)
-                ew_Session(EW_PROJECT_NAME & "_Failure_Message") = sMessage
+                AddSessionMessage("_Failure_Message", v)
             End Set
         End Property
 
@@ -120,9 +123,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return CStr(ew_Session(EW_PROJECT_NAME & "_Success_Message"))
             End Get
             Set(ByVal v As String)
-                Dim sMessage As String = Convert.ToString(ew_Session(EW_PROJECT_NAME & "_Success_Message"))
-                ew_AddMessage(sMessage, v)
-                ew_Session(EW_PROJECT_NAME & "_Success_Message") = sMessage
+                AddSessionMessage("_Success_Message", v)
             End Set
         End Property
 
@@ -687,6 +688,13 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
                 Return SqlFiltered & IIf(sOrderBy = "", "", " ORDER BY " & sOrderBy)
             End Get
         End Property
+
+        ' Set the fields' database values from a row
+        Public Sub LoadDbValues(ByVal row As System.Collections.Specialized.OrderedDictionary)
+            For Each fld As cField In Fields
+                fld.DbValue = row(fld.FldName)
+            Next
+        End Sub
 
         ' The number of rows of the current filter
         Public Function SelectRecordCount() As Integer

@@ -258,7 +258,7 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
         Public Sub SetUpSortOrder()
             If ew_Get("order") = "" Then Exit Sub
             Dim fld As cField = m_Table.FieldByVar(ew_Get("order"))
-            Dim orderType As String = ew_Get("ordertype").ToUpperInvariant()
+            Dim orderType As String = UCase(ew_Get("ordertype"))
             If fld IsNot Nothing AndAlso (orderType = "ASC" OrElse orderType = "DESC") Then
                 m_Table.UpdateSort(fld, orderType)
                 m_Table.StartRecordNumber = 1

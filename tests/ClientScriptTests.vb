@@ -22,7 +22,7 @@ Public Class ClientScriptTests
 
     <Fact>
     Public Sub HeaderSortsAndRequiredFieldStopsThePostAndCalendarFillsTheDate()
-        Site.Sql("DELETE FROM [ApplicationServices]; INSERT OR REPLACE INTO [Applications] VALUES (1, 'Booking')")
+        Site.Sql("DELETE FROM [ApplicationServices]; DELETE FROM [CompanyRequestRegeister]; INSERT OR REPLACE INTO [Applications] VALUES (1, 'Booking')")
         Using b As New Browser()
             b.SignIn()
             b.Go("LogUserslist.aspx")
@@ -40,6 +40,12 @@ Public Class ClientScriptTests
             b.Click("#cal_x_RegisterDate")
             b.Click("#calendar_popup a[data-day='15']")
             Assert.Matches("^15/\d\d/\d{4}$", CStr(b.Run("return document.getElementById('x_RegisterDate').value;")))
+            ' A bad e-mail stops the post in the browser
+            b.Run("window.alert = function(m) { window.lastAlert = m; }; window.notReloaded = true; var f = document.forms.CompanyRequestRegeister_add; f.x_CompanyName.value = 'Co'; f.x_CompanyMail.value = 'not-an-email'; f.x_CompanyPhone.value = '1'; f.x_CompnyAddress.value = 'a'; f.x_CompanyPassword.value = 'p';")
+            b.Click("#btnAction")
+            Assert.Equal("Incorrect email", CStr(b.Run("return window.lastAlert;")))
+            Assert.True(CBool(b.Run("return window.notReloaded === true;")))
+            Assert.Equal(0L, Site.Scalar("SELECT COUNT(*) FROM [CompanyRequestRegeister]"))
         End Using
     End Sub
 

@@ -34,8 +34,10 @@ Public Class LogUsersTests
         Assert.True(html.IndexOf("<div>user23</div>") < html.IndexOf("<div>user00</div>"))
         Assert.Matches(">User</td><td style=""width: 10px;""><img src=""aspximages/sortdown.gif""", html)
         Assert.Contains("ew_Sort(event,'LogUserslist.aspx?order=User&ordertype=ASC',1);", html)
-        ' The sort stays for the next visit
+        ' The sort stays for the next visit, and an order without ordertype leaves it as it is
         html = Site.GetText(client, "LogUserslist.aspx")
+        Assert.True(html.IndexOf("<div>user24</div>") < html.IndexOf("<div>user00</div>"))
+        html = Site.GetText(client, "LogUserslist.aspx?order=User")
         Assert.True(html.IndexOf("<div>user24</div>") < html.IndexOf("<div>user00</div>"))
     End Sub
 

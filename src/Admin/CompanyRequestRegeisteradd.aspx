@@ -1,7 +1,6 @@
 <%@ Page Language="vb" CodeFile="CompanyRequestRegeisteradd.aspx.vb" Inherits="CompanyRequestRegeisteradd" CodePage="65001"  MasterPageFile="masterpage.master" %>
 <asp:Content ID="Content1" ContentPlaceHolderID="Content" Runat="Server">
 <script type="text/javascript">
-<!--
 var CompanyRequestRegeister_add = new ew_Form("CompanyRequestRegeister_add");
 
 // Validate form
@@ -55,7 +54,6 @@ CompanyRequestRegeister_add.ValidateRequired = true; // uses JavaScript validati
 <% Else %>
 CompanyRequestRegeister_add.ValidateRequired = false; // no JavaScript validation
 <% End If %>
-//-->
 </script>
 <p class="aspnetmaker"><%= Language.Phrase("Add")%>&nbsp;<%= Language.Phrase("TblTypeTABLE")%><%= CompanyRequestRegeister.TableCaption %></p>
 <p class="aspnetmaker"><a href="<%= CompanyRequestRegeister.ReturnUrl %>"><%= Language.Phrase("GoBack")%></a></p>

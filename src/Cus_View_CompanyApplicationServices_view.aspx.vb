@@ -111,7 +111,8 @@ Public Class Cus_View_CompanyApplicationServicesview
                 Cus_View_CompanyApplicationServices.LoadDbValues(row)
                 Cus_View_CompanyApplicationServices.IsActive.DbValue = IIf(ew_ConvertToBool(row("IsActive")), "1", "0")
                 Cus_View_CompanyApplicationServices.IsPaid.DbValue = IIf(ew_ConvertToBool(row("IsPaid")), "1", "0")
-            Catch
+            Catch ex As Exception
+                FailureMessage = ex.Message
                 Return False
             Finally
                 Conn.CloseTempDataReader()

@@ -444,7 +444,7 @@ Public Class HomeSectionview
                 HomeSection.CurrentAction = "I" ' Display form
                 Select Case HomeSection.CurrentAction
                     Case "I" ' Get a record to display
-                        ' Any exception while reading counts as no record. The NoRecord phrase is
+                        ' An exception while reading becomes the failure message. The NoRecord phrase is
                         ' added only when no other success or failure message is pending, so it
                         ' does not stack on an earlier message.
                         If Not LoadRow() Then ' Load record based on key
@@ -535,7 +535,8 @@ Public Class HomeSectionview
                     Return False
                 End If
                 LoadRowValues(rs) ' Load row values
-            Catch
+            Catch ex As Exception
+                FailureMessage = ex.Message
                 Return False
             Finally
                 ' The temporary reader is closed on every path, including the early False returns.

@@ -80,9 +80,11 @@ Public Class Company_AboutDictionaryTests
     <Fact>
     Public Sub GridAddInsertsTheFilledRowsUnderTheMaster()
         Seed()
+        Site.Sql("INSERT INTO [Languages] VALUES (3, 'Arabic & <Farsi>')")
         Dim client As HttpClient = Site.SignedIn()
         Site.GetText(client, "Company_AboutDictionarylist.aspx?showmaster=Company_About&AboutID=2")
         Dim form As String = Site.GetText(client, "Company_AboutDictionarylist.aspx?a=gridadd")
+        Assert.Matches("<option value=""3"">\s*Arabic &amp; &lt;Farsi&gt;\s*</option>", form)
         Assert.Contains("<input type=""hidden"" id=""x5_AboutID"" name=""x5_AboutID"" value=""2"">", form)
         Assert.Contains("<input type=""hidden"" name=""key_count"" id=""key_count"" value=""5"" />", form)
         Assert.Contains("data-rowindex=""$rowindex$"" id=""r0_Company_AboutDictionary""", form)

@@ -52,10 +52,10 @@ Public Class ApplicationServicesAddTests
 
     <Fact>
     Public Sub AddsTheServiceAndReturnsToTheList()
-        Site.Sql("DELETE FROM [ApplicationServices]; INSERT OR REPLACE INTO [Applications] VALUES (1, 'Booking'), (2, 'Fleet')")
+        Site.Sql("DELETE FROM [ApplicationServices]; INSERT OR REPLACE INTO [Applications] VALUES (1, 'Booking'), (2, 'Fleet & Rail <EU>')")
         Dim client As HttpClient = Site.SignedIn()
         Dim html As String = Site.GetText(client, "ApplicationServicesadd.aspx")
-        Assert.Matches("<option value=""1"">\s*Booking\s*</option>\s*<option value=""2"">\s*Fleet", html)
+        Assert.Matches("<option value=""1"">\s*Booking\s*</option>\s*<option value=""2"">\s*Fleet &amp; Rail &lt;EU&gt;\s*</option>", html)
         Dim r As HttpResponseMessage = Site.Post(client, "ApplicationServicesadd.aspx", "a_add", "A", "x_ApplicationID", "2", "x_ServiceName", "Trains", "x_ServiceDescription", "Rail")
         Assert.Equal(HttpStatusCode.Found, r.StatusCode)
         Assert.Equal("/Admin/ApplicationServiceslist.aspx", r.Headers.Location.OriginalString)

@@ -79,7 +79,7 @@ Namespace ASP
                         __w.Write("""")
                         __w.Write(selwrk)
                         __w.Write(">" & vbCrLf)
-                        __w.Write(odwrk(1))
+                        __w.Write(AspNetMaker9_Travel_System_Centralized.ew_HtmlEncode(odwrk(1)))
                         __w.Write(vbCrLf & "</option>" & vbCrLf)
                     Next
                 End If

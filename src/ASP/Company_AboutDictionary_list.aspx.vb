@@ -641,7 +641,7 @@ Namespace ASP
                                                 __w.Write("""")
                                                 __w.Write(selwrk)
                                                 __w.Write(">" & vbCrLf)
-                                                __w.Write(odwrk(1))
+                                                __w.Write(ew_HtmlEncode(odwrk(1)))
                                                 __w.Write(vbCrLf & "</option>" & vbCrLf)
                                             Next
                                         End If
@@ -698,7 +698,7 @@ Namespace ASP
                                                 __w.Write("""")
                                                 __w.Write(selwrk)
                                                 __w.Write(">" & vbCrLf)
-                                                __w.Write(odwrk(1))
+                                                __w.Write(ew_HtmlEncode(odwrk(1)))
                                                 __w.Write(vbCrLf & "</option>" & vbCrLf)
                                             Next
                                         End If
@@ -772,7 +772,7 @@ Namespace ASP
                                             __w.Write("""")
                                             __w.Write(selwrk)
                                             __w.Write(">" & vbCrLf)
-                                            __w.Write(odwrk(1))
+                                            __w.Write(ew_HtmlEncode(odwrk(1)))
                                             __w.Write(vbCrLf & "</option>" & vbCrLf)
                                         Next
                                     End If
@@ -809,7 +809,7 @@ Namespace ASP
                                             __w.Write("""")
                                             __w.Write(selwrk)
                                             __w.Write(">" & vbCrLf)
-                                            __w.Write(odwrk(1))
+                                            __w.Write(ew_HtmlEncode(odwrk(1)))
                                             __w.Write(vbCrLf & "</option>" & vbCrLf)
                                         Next
                                     End If
@@ -1015,7 +1015,7 @@ Namespace ASP
                                     __w.Write("""")
                                     __w.Write(selwrk)
                                     __w.Write(">" & vbCrLf)
-                                    __w.Write(odwrk(1))
+                                    __w.Write(ew_HtmlEncode(odwrk(1)))
                                     __w.Write(vbCrLf & "</option>" & vbCrLf)
                                 Next
                             End If
@@ -1054,7 +1054,7 @@ Namespace ASP
                                 __w.Write("""")
                                 __w.Write(selwrk)
                                 __w.Write(">" & vbCrLf)
-                                __w.Write(odwrk(1))
+                                __w.Write(ew_HtmlEncode(odwrk(1)))
                                 __w.Write(vbCrLf & "</option>" & vbCrLf)
                             Next
                         End If

@@ -710,7 +710,7 @@ Public Class HomeSectionview
                     End If
                     drWrk = Conn.GetTempDataReader(sSqlWrk)
                     If drWrk.Read Then
-                        HomeSection.UserID_Add.ViewValue = drWrk("FullName")
+                        HomeSection.UserID_Add.ViewValue = ew_HtmlEncode(drWrk("FullName"))
                     Else
                         HomeSection.UserID_Add.ViewValue = HomeSection.UserID_Add.CurrentValue
                     End If
@@ -741,7 +741,7 @@ Public Class HomeSectionview
                     End If
                     drWrk = Conn.GetTempDataReader(sSqlWrk)
                     If drWrk.Read Then
-                        HomeSection.UserID_Edit.ViewValue = drWrk("FullName")
+                        HomeSection.UserID_Edit.ViewValue = ew_HtmlEncode(drWrk("FullName"))
                     Else
                         HomeSection.UserID_Edit.ViewValue = HomeSection.UserID_Edit.CurrentValue
                     End If

@@ -197,13 +197,13 @@ Partial Public Class AspNetMaker9_Travel_System_Centralized
             Security.UserID_Loaded()
         End Sub
 
-        ' The name that a lookup query gives an ID, or the ID where no row matches
+        ' The name that a lookup query gives an ID, or the ID where no row matches, HTML-encoded
         Public Function LookupValue(ByVal sql As String, ByVal value As Object) As Object
             If ew_Empty(value) Then Return System.DBNull.Value
             Dim ht As New Hashtable
             ht("@value") = value
             Dim name As Object = Conn.ExecuteScalar(sql, ht)
-            Return IIf(name Is Nothing OrElse IsDBNull(name), value, name)
+            Return ew_HtmlEncode(IIf(name Is Nothing OrElse IsDBNull(name), value, name))
         End Function
 
         ' The (value, text) pairs of a lookup, after a blank choice

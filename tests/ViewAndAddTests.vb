@@ -3,7 +3,7 @@ Public Class Cus_View_CompanyApplicationServicesTests
 
     Shared Sub New()
         Site.Sql("DELETE FROM [Companies]; DELETE FROM [Applications]; DELETE FROM [ApplicationServices]; DELETE FROM [CompanyApplicationServices];" &
-            "INSERT INTO [Companies] VALUES (1, 'Acme', 'acme@example.com'), (2, 'Beta', 'beta@example.com');" &
+            "INSERT INTO [Companies] VALUES (1, 'Acme', 'acme@example.com'), (2, 'Beta & Sons', 'beta@example.com');" &
             "INSERT INTO [Applications] VALUES (1, 'Booking'), (2, 'Fleet');" &
             "INSERT INTO [ApplicationServices] VALUES (1, 1, 'Hotels', 'h'), (2, 2, 'Cars', 'c');" &
             "INSERT INTO [CompanyApplicationServices] VALUES (1, 1, 1, 1, '2026-01-01 00:00:00', '2026-12-31 00:00:00', 1, 0, 1, '2026-01-01 09:00:00', 99, NULL)," &
@@ -23,7 +23,7 @@ Public Class Cus_View_CompanyApplicationServicesTests
         Assert.Contains("<a href=""Cus_View_CompanyApplicationServicesedit.aspx?ID=1"">Edit</a>", html)
 
         html = Site.GetText(client, "Cus_View_CompanyApplicationServicesview.aspx?ID=2")
-        For Each value As String In {"Beta", "Fleet", "77", "01/02/2026", "31/01/2027", "01/03/2026 11:45:00"}
+        For Each value As String In {"Beta &amp; Sons", "Fleet", "77", "01/02/2026", "31/01/2027", "01/03/2026 11:45:00"}
             Assert.Contains("<div>" & value & "</div>", html)
         Next
         Assert.Matches(">Paid</td>\s*<td>\s*<input type=""checkbox"" value=""Y"" checked", html)

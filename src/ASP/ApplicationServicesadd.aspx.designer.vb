@@ -43,7 +43,7 @@ Namespace ASP
             __w.Write(Language.Phrase("Add"))
             __w.Write("&nbsp;")
             __w.Write(Language.Phrase("TblTypeTABLE"))
-            __w.Write(DirectCast(ApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).TableCaption)
+            __w.Write(ApplicationServices.TableCaption)
             __w.Write("</p>" & vbCrLf & "<p class=""aspnetmaker""><a href=""")
             __w.Write(ApplicationServices.ReturnUrl)
             __w.Write(""">")
@@ -54,7 +54,7 @@ Namespace ASP
             Me.WriteUTF8ResourceString(__w, 3356, 455, True)
             If ApplicationServices.ApplicationID.Visible Then
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ApplicationID""")
-                __w.Write(DirectCast(ApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).RowAttributes)
+                __w.Write(ApplicationServices.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(ApplicationServices.ApplicationID.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -89,7 +89,7 @@ Namespace ASP
             End If
             If ApplicationServices.ServiceName.Visible Then
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ServiceName""")
-                __w.Write(DirectCast(ApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).RowAttributes)
+                __w.Write(ApplicationServices.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(ApplicationServices.ServiceName.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))
@@ -105,7 +105,7 @@ Namespace ASP
             End If
             If ApplicationServices.ServiceDescription.Visible Then
                 __w.Write(vbCrLf & vbTab & "<tr id=""r_ServiceDescription""")
-                __w.Write(DirectCast(ApplicationServices, AspNetMaker9_Travel_System_Centralized.cTable).RowAttributes)
+                __w.Write(ApplicationServices.RowAttributes)
                 __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
                 __w.Write(ApplicationServices.ServiceDescription.FldCaption)
                 __w.Write(Language.Phrase("FieldRequiredIndicator"))

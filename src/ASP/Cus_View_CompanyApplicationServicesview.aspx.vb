@@ -50,7 +50,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         __w.Write(vbCrLf)
         ' An empty Export means a normal browser view. Client script is written only then, so
         ' exported output carries no script.
-        If ew_Empty(CType(Cus_View_CompanyApplicationServices, cTable).Export) Then
+        If ew_Empty(Cus_View_CompanyApplicationServices.Export) Then
             Me.WriteUTF8ResourceString(__w, 12834, 712, True)
             __w.Write(vbCrLf & "Cus_View_CompanyApplicationServices_view.ValidateRequired = true; // uses JavaScript validation" & vbCrLf)
             __w.Write(vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf & "<script language=""JavaScript"" type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf & "// Write your client script here, no need to add script tags." & vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf)
@@ -59,13 +59,13 @@ Public Class Cus_View_CompanyApplicationServicesview
         __w.Write(Language.Phrase("View"))
         __w.Write("&nbsp;")
         __w.Write(Language.Phrase("TblTypeCUSTOMVIEW"))
-        __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).TableCaption)
+        __w.Write(Cus_View_CompanyApplicationServices.TableCaption)
         __w.Write(vbCrLf & "&nbsp;&nbsp;")
         ' Export options are rendered inside the title paragraph, next to the caption.
         Cus_View_CompanyApplicationServices_view.ExportOptions.Render("body")
         __w.Write(vbCrLf & "</p>" & vbCrLf)
         ' The back-to-list and edit links are left out of exported output.
-        If ew_Empty(CType(Cus_View_CompanyApplicationServices, cTable).Export) Then
+        If ew_Empty(Cus_View_CompanyApplicationServices.Export) Then
             __w.Write(vbCrLf & "<p class=""aspnetmaker"">" & vbCrLf & "<a href=""")
             __w.Write(Cus_View_CompanyApplicationServices_view.ListUrl)
             __w.Write(""">")
@@ -91,7 +91,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         If Cus_View_CompanyApplicationServices.CompanyID.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_CompanyID""")
             ' Every row receives the same table-level RowAttributes.
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.CompanyID.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -104,7 +104,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.ApplicationID.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_ApplicationID""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.ApplicationID.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -117,7 +117,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.ApplicationServiceID.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_ApplicationServiceID""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.ApplicationServiceID.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -130,7 +130,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.FromDate.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_FromDate""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.FromDate.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -143,7 +143,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.ToDate.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_ToDate""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.ToDate.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -156,7 +156,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.IsActive.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_IsActive""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.IsActive.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -179,7 +179,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.IsPaid.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_IsPaid""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.IsPaid.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -199,7 +199,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.zEmail.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_zEmail""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.zEmail.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -223,7 +223,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.UserID_Add.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_UserID_Add""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.UserID_Add.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -236,7 +236,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.Date_Add.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_Date_Add""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.Date_Add.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -249,7 +249,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.UserID_Edit.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_UserID_Edit""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.UserID_Edit.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -262,7 +262,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         End If
         If Cus_View_CompanyApplicationServices.Date_Edit.Visible Then
             __w.Write(vbCrLf & vbTab & "<tr id=""r_Date_Edit""")
-            __w.Write(CType(Cus_View_CompanyApplicationServices, cTable).RowAttributes)
+            __w.Write(Cus_View_CompanyApplicationServices.RowAttributes)
             __w.Write(">" & vbCrLf & vbTab & vbTab & "<td class=""ewTableHeader"">")
             __w.Write(Cus_View_CompanyApplicationServices.Date_Edit.FldCaption)
             __w.Write("</td>" & vbCrLf & vbTab & vbTab & "<td")
@@ -279,7 +279,7 @@ Public Class Cus_View_CompanyApplicationServicesview
         ' The footer follows the closed grid.
         Cus_View_CompanyApplicationServices_view.ShowPageFooter()
         ' The startup script block is also written only outside export.
-        If ew_Empty(CType(Cus_View_CompanyApplicationServices, cTable).Export) Then __w.Write(vbCrLf & "<script language=""JavaScript"" type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf & "// Write your table-specific startup script here" & vbCrLf & "// document.write(""page loaded"");" & vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf)
+        If ew_Empty(Cus_View_CompanyApplicationServices.Export) Then __w.Write(vbCrLf & "<script language=""JavaScript"" type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf & "// Write your table-specific startup script here" & vbCrLf & "// document.write(""page loaded"");" & vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf)
     End Sub
 
     <DebuggerNonUserCode()>

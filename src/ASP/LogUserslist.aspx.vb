@@ -58,12 +58,12 @@ Public Class LogUserslist
         ' Script blocks are written only for the interactive page. Each offset and length pair
         ' addresses a block in the string resource read in the constructor and stays valid only
         ' with that resource.
-        If ew_Empty(CType(LogUsers, cTable).Export) Then
+        If ew_Empty(LogUsers.Export) Then
             Me.WriteUTF8ResourceString(__w, 11891, 523, True)
             __w.Write(vbCrLf & "LogUsers_list.ValidateRequired = true; // uses JavaScript validation" & vbCrLf)
             Me.WriteUTF8ResourceString(__w, 12414, 420, True)
         End If
-        If Not ew_Empty(CType(LogUsers, cTable).Export) AndAlso CType(LogUsers, cTable).Export = "print" Then
+        If Not ew_Empty(LogUsers.Export) AndAlso LogUsers.Export = "print" Then
         End If
         LogUsers_list.Recordset = LogUsers_list.LoadRecordset()
         LogUsers_list.StartRec = 1
@@ -71,10 +71,10 @@ Public Class LogUserslist
         ' before SetUpStartRec and the pager read DisplayRecs. With no records it becomes 0.
         If LogUsers_list.DisplayRecs <= 0 Then LogUsers_list.DisplayRecs = LogUsers_list.TotalRecs
         ' Runs for every normal page view. Only an export with ExportAll set keeps StartRec at 1.
-        If Not LogUsers.ExportAll OrElse Not ew_NotEmpty(CType(LogUsers, cTable).Export) Then LogUsers_list.SetUpStartRec()
+        If Not LogUsers.ExportAll OrElse Not ew_NotEmpty(LogUsers.Export) Then LogUsers_list.SetUpStartRec()
         __w.Write(vbCrLf & "<p class=""aspnetmaker ewTitle"" style=""white-space: nowrap;"">")
         __w.Write(Language.Phrase("TblTypeTABLE"))
-        __w.Write(CType(LogUsers, cTable).TableCaption)
+        __w.Write(LogUsers.TableCaption)
         __w.Write(vbCrLf & "&nbsp;&nbsp;")
         LogUsers_list.ExportOptions.Render("body")
         __w.Write(vbCrLf & "</p>" & vbCrLf)
@@ -83,7 +83,7 @@ Public Class LogUserslist
         __w.Write(vbCrLf & "<br />" & vbCrLf & "<table cellspacing=""0"" class=""ewGrid""><tr><td class=""ewGridContent"">" & vbCrLf)
         ' The pager, records-per-page selector and add link appear only on the interactive page,
         ' never in export output.
-        If ew_Empty(CType(LogUsers, cTable).Export) Then
+        If ew_Empty(LogUsers.Export) Then
             __w.Write(vbCrLf & "<div class=""ewGridUpperPanel"">" & vbCrLf)
             If LogUsers.CurrentAction <> "gridadd" AndAlso LogUsers.CurrentAction <> "gridedit" Then
                 __w.Write(vbCrLf & "<form name=""ewpagerform"" id=""ewpagerform"" class=""ewForm"">" & vbCrLf & "<table border=""0"" cellspacing=""0"" cellpadding=""0"" class=""ewPager"">" & vbCrLf & vbTab & "<tr>" & vbCrLf & vbTab & vbTab & "<td>" & vbCrLf)
@@ -234,7 +234,7 @@ Public Class LogUserslist
         ' With no records the form stays empty, with no table, header or rows.
         If LogUsers_list.TotalRecs > 0 Then
             __w.Write(vbCrLf & "<table cellspacing=""0"" data-rowhighlightclass=""ewTableHighlightRow"" data-rowselectclass=""ewTableSelectRow"" data-roweditclass=""ewTableEditRow"" class=""ewTable ewTableSeparate"">" & vbCrLf)
-            __w.Write(CType(LogUsers, cTable).TableCustomInnerHtml)
+            __w.Write(LogUsers.TableCustomInnerHtml)
             __w.Write(vbCrLf & "<thead><!-- Table header -->" & vbCrLf & vbTab & "<tr class=""ewTableHeader"">" & vbCrLf)
             ' Called before the header options render, so the left and right option cells line up
             ' with those of each body row.
@@ -382,7 +382,7 @@ Public Class LogUserslist
             __w.Write(vbCrLf & vbTab & "</tr>" & vbCrLf & "</thead>" & vbCrLf & "<tbody><!-- Table body -->" & vbCrLf)
             ' Exporting all records ignores paging. StopRec covers every record, and StartRec
             ' stays 1 because SetUpStartRec was skipped above.
-            If LogUsers.ExportAll AndAlso ew_NotEmpty(CType(LogUsers, cTable).Export) Then
+            If LogUsers.ExportAll AndAlso ew_NotEmpty(LogUsers.Export) Then
                 LogUsers_list.StopRec = LogUsers_list.TotalRecs
             Else
                 ' The page's last record is StartRec + DisplayRecs - 1, capped at TotalRecs. With
@@ -409,8 +409,8 @@ Public Class LogUserslist
             End If
             ' One render with RowType 6 happens before the loop. Each data row then switches to
             ' RowType 1 before its own RenderRow.
-            CType(LogUsers, cTable).RowType = 6
-            CType(LogUsers, cTable).ResetAttrs()
+            LogUsers.RowType = 6
+            LogUsers.ResetAttrs()
             LogUsers_list.RenderRow()
             LogUsers_list.RowCnt = 0
             isEof = False
@@ -430,20 +430,20 @@ Public Class LogUserslist
                     ' Attributes and the CSS class are cleared for every row. This stops values
                     ' from the previous row, or from the render before the loop, from carrying
                     ' over.
-                    CType(LogUsers, cTable).ResetAttrs()
-                    CType(LogUsers, cTable).CssClass = ""
+                    LogUsers.ResetAttrs()
+                    LogUsers.CssClass = ""
                     If LogUsers.CurrentAction = "gridadd" Then
                     Else
                         LogUsers_list.LoadRowValues(LogUsers_list.Recordset)
                     End If
-                    CType(LogUsers, cTable).RowType = 1
+                    LogUsers.RowType = 1
                     ' Set after ResetAttrs and before RenderRow and RowAttributes, so the handlers
                     ' end up in every row's tr tag.
-                    ew_SetAttr(CType(LogUsers, cTable).RowAttrs, New String(,) {{"onmouseover", "ew_MouseOver(event, this);"}, {"onmouseout", "ew_MouseOut(event, this);"}, {"onclick", "ew_Click(event, this);"}})
+                    ew_SetAttr(LogUsers.RowAttrs, New String(,) {{"onmouseover", "ew_MouseOver(event, this);"}, {"onmouseout", "ew_MouseOut(event, this);"}, {"onclick", "ew_Click(event, this);"}})
                     LogUsers_list.RenderRow()
                     LogUsers_list.RenderListOptions()
                     __w.Write(vbCrLf & vbTab & "<tr")
-                    __w.Write(CType(LogUsers, cTable).RowAttributes)
+                    __w.Write(LogUsers.RowAttributes)
                     __w.Write(">" & vbCrLf)
                     LogUsers_list.ListOptions.Render("body", "left")
                     If LogUsers.Id.Visible Then
@@ -533,7 +533,7 @@ Public Class LogUserslist
         ' The lower panel repeats the upper pager and add link. It appears only when records exist
         ' and the page is not being exported.
         If LogUsers_list.TotalRecs > 0 Then
-            If ew_Empty(CType(LogUsers, cTable).Export) Then
+            If ew_Empty(LogUsers.Export) Then
                 __w.Write(vbCrLf & "<div class=""ewGridLowerPanel"">" & vbCrLf)
                 If LogUsers.CurrentAction <> "gridadd" AndAlso LogUsers.CurrentAction <> "gridedit" Then
                     __w.Write(vbCrLf & "<form name=""ewpagerform"" id=""ewpagerform"" class=""ewForm"">" & vbCrLf & "<table border=""0"" cellspacing=""0"" cellpadding=""0"" class=""ewPager"">" & vbCrLf & vbTab & "<tr>" & vbCrLf & vbTab & vbTab & "<td>" & vbCrLf)
@@ -669,11 +669,11 @@ Public Class LogUserslist
             End If
         End If
         __w.Write(vbCrLf & "</td></tr></table>" & vbCrLf)
-        If CType(LogUsers, cTable).Export = "" AndAlso LogUsers.CurrentAction = "" Then
+        If LogUsers.Export = "" AndAlso LogUsers.CurrentAction = "" Then
         End If
         LogUsers_list.ShowPageFooter()
         ' The startup script is likewise left out of export output.
-        If ew_Empty(CType(LogUsers, cTable).Export) Then __w.Write(vbCrLf & "<script language=""JavaScript"" type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf & "// Write your table-specific startup script here" & vbCrLf & "// document.write(""page loaded"");" & vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf)
+        If ew_Empty(LogUsers.Export) Then __w.Write(vbCrLf & "<script language=""JavaScript"" type=""text/javascript"">" & vbCrLf & "<!--" & vbCrLf & "// Write your table-specific startup script here" & vbCrLf & "// document.write(""page loaded"");" & vbCrLf & "//-->" & vbCrLf & "</script>" & vbCrLf)
     End Sub
 
     <DebuggerNonUserCode()>
